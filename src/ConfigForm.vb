@@ -339,10 +339,8 @@ Public Class ConfigForm
         If result = 0 Then
             set_default_values()
         Else
-            ' m_INTF_num is still -1 while load_values runs, so any default name or LU search it
-            ' falls back to is made with -1.
-            load_values(lcl_INTF_num)
             m_INTF_num = lcl_INTF_num
+            load_values(lcl_INTF_num)
         End If
 
         set_gui_control_values()
