@@ -19,32 +19,26 @@ Public Class ConfigFormTests
         Return form
     End Function
 
-    Private Shared Sub AssertDefaults(ByVal form As ConfigForm, ByVal name As String, ByVal lu As Integer)
+    Private Shared Sub AssertShown(ByVal form As ConfigForm, ByVal name As String, ByVal lu As Integer, ByVal polarity As Boolean(), ByVal dataport As String, ByVal handshake As String, ByVal reset As Boolean, ByVal read_clock As String, ByVal delay As String, ByVal pullups As Boolean)
         Assert.Equal(name, form.TextBoxInterface.Text)
         Assert.Equal(lu, form.NumericUpDownLU.Value)
-        Assert.Equal({False, False, False, True, False}, {form.CheckBoxDOUT.Checked, form.CheckBoxDIN.Checked, form.CheckBoxPSTS.Checked, form.CheckBoxPFLG.Checked, form.CheckBoxPCTL.Checked})
-        Assert.Equal("Compatibility", form.ComboBoxDataPort.Text)
-        Assert.Equal("FULL", form.ComboBoxHandshake.Text)
-        Assert.False(form.CheckBoxReset.Checked)
-        Assert.Equal("READ", form.ComboBoxReadClock.Text)
-        Assert.Equal("400", form.TextBoxPCTLDelay.Text)
-        Assert.True(form.CheckBoxPullUp.Checked)
+        Assert.Equal(polarity, {form.CheckBoxDOUT.Checked, form.CheckBoxDIN.Checked, form.CheckBoxPSTS.Checked, form.CheckBoxPFLG.Checked, form.CheckBoxPCTL.Checked})
+        Assert.Equal(dataport, form.ComboBoxDataPort.Text)
+        Assert.Equal(handshake, form.ComboBoxHandshake.Text)
+        Assert.Equal(reset, form.CheckBoxReset.Checked)
+        Assert.Equal(read_clock, form.ComboBoxReadClock.Text)
+        Assert.Equal(delay, form.TextBoxPCTLDelay.Text)
+        Assert.Equal(pullups, form.CheckBoxPullUp.Checked)
+    End Sub
+
+    Private Shared Sub AssertDefaults(ByVal form As ConfigForm, ByVal name As String, ByVal lu As Integer)
+        AssertShown(form, name, lu, {False, False, False, True, False}, "Compatibility", "FULL", False, "READ", "400", True)
     End Sub
 
     <Fact>
     Public Sub C1_OpenShowsTheStoredSettings()
         Dim form = Opened(5)
-        Dialog.Run(form, Sub()
-                             Assert.Equal("gpio", form.TextBoxInterface.Text)
-                             Assert.Equal(12, form.NumericUpDownLU.Value)
-                             Assert.Equal({True, False, False, True, True}, {form.CheckBoxDOUT.Checked, form.CheckBoxDIN.Checked, form.CheckBoxPSTS.Checked, form.CheckBoxPFLG.Checked, form.CheckBoxPCTL.Checked})
-                             Assert.Equal("Enhanced", form.ComboBoxDataPort.Text)
-                             Assert.Equal("PULSE", form.ComboBoxHandshake.Text)
-                             Assert.True(form.CheckBoxReset.Checked)
-                             Assert.Equal("BUSY", form.ComboBoxReadClock.Text)
-                             Assert.Equal("1000", form.TextBoxPCTLDelay.Text)
-                             Assert.False(form.CheckBoxPullUp.Checked)
-                         End Sub)
+        Dialog.Run(form, Sub() AssertShown(form, "gpio", 12, {True, False, False, True, True}, "Enhanced", "PULSE", True, "BUSY", "1000", False))
     End Sub
 
     <Fact>
@@ -89,17 +83,7 @@ Public Class ConfigFormTests
         Assert.Contains("[0]" & vbLf & "LU=20" & vbLf & "Name=scope2" & vbLf & "Interface=t62622" & vbLf & "Location=1" & vbLf & "Pol=0b01010" & vbLf & "Mode=0x22" & vbLf & "RdClk=0x22" & vbLf & "Delay=90" & vbLf & "Pull=0" & vbLf & "SerialNumber=3" & vbLf, File.ReadAllText(store))
 
         Dim again = Opened(3)
-        Dialog.Run(again, Sub()
-                              Assert.Equal("scope2", again.TextBoxInterface.Text)
-                              Assert.Equal(20, again.NumericUpDownLU.Value)
-                              Assert.True(again.CheckBoxDIN.Checked)
-                              Assert.Equal("Enhanced", again.ComboBoxDataPort.Text)
-                              Assert.Equal("ASYNC", again.ComboBoxHandshake.Text)
-                              Assert.False(again.CheckBoxReset.Checked)
-                              Assert.Equal("READY", again.ComboBoxReadClock.Text)
-                              Assert.Equal("90", again.TextBoxPCTLDelay.Text)
-                              Assert.False(again.CheckBoxPullUp.Checked)
-                          End Sub)
+        Dialog.Run(again, Sub() AssertShown(again, "scope2", 20, {False, True, False, True, False}, "Enhanced", "ASYNC", False, "READY", "90", False))
     End Sub
 
     <Fact>
