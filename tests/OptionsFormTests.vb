@@ -41,7 +41,6 @@ Public Class OptionsFormTests
                              form.ComboBox_maxcnt.Text = "128"
                              form.ComboBoxReadEOI.Text = "0x1F"
                              form.ComboBoxGPIOWidth.SelectedIndex = 1
-                             form.ComboBoxTermChar.Text = "NONE"
                              form.ComboBoxTimeout.SelectedIndex = 6
                              form.ComboBoxUpdatePeriod.SelectedIndex = 0
                              form.ButtonOK.PerformClick()
