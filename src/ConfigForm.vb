@@ -392,8 +392,12 @@ Public Class ConfigForm
 
         get_gui_control_values()
 
-        ' m_INTF_num stays -1 when the rotary switch has no interface entry, and then nothing is
-        ' stored at all.
+        ' A rotary switch with no interface entry gets a new interface number from the library;
+        ' m_ok stays False unless every parameter is written.
+        m_ok = False
+        If m_INTF_num = -1 Then
+            get_x2622_INTF_new(m_INTF_num)
+        End If
         If m_INTF_num <> -1 Then
             ' The entry is removed and created again, so parameters not written below do not
             ' survive; if any write fails, the entry is removed and the rest are skipped.
@@ -466,6 +470,7 @@ Public Class ConfigForm
                 remove_x2622_INTF(m_INTF_num)
                 Exit Sub
             End If
+            m_ok = True
 
         End If
 
@@ -473,8 +478,8 @@ Public Class ConfigForm
     End Sub
 
     ''' <summary>
-    ''' m_ok, m_dataport and m_handshake are set only when validation passes, so the caller reads
-    ''' the summary strings only after OK.
+    ''' m_ok, m_dataport and m_handshake are set only when validation passes, and m_ok stays True
+    ''' only when the settings are stored, so the caller reads the summary strings only after OK.
     ''' </summary>
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
         Dim result As Integer

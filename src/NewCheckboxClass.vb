@@ -13,7 +13,9 @@ Public Class NewCheckboxClass
         MyBase.OnPaint(pevent)
         ' An image, when set, takes precedence over FillColor.
         If CenterSquareImage Is Nothing Then
-            pevent.Graphics.FillRectangle(New SolidBrush(CenterSquareColor), r)
+            Using brush As New SolidBrush(CenterSquareColor)
+                pevent.Graphics.FillRectangle(brush, r)
+            End Using
         Else
             pevent.Graphics.DrawImage(CenterSquareImage, r)
         End If

@@ -35,7 +35,7 @@ Public Class OptionsForm
         If (termchar = -1) Then
             ComboBoxTermChar.Text = "NONE"
         Else
-            ComboBoxTermChar.Text = ChrW(termchar)
+            ComboBoxTermChar.Text = Chr(termchar)
         End If
 
 

@@ -152,6 +152,20 @@ int set_x2622_INTF_param(int intf_num, const char *name, const char *value)
     return save();
 }
 
+/* The lowest interface number that no entry holds; the entry itself is made by create. */
+int get_x2622_INTF_new(int *intf_num)
+{
+    int num = 0;
+
+    load();
+    if (entry_count == MAX_ENTRIES)
+        return 0;
+    while (find(num))
+        num++;
+    *intf_num = num;
+    return 1;
+}
+
 int create_x2622_INTF(int intf_num)
 {
     load();

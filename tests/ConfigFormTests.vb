@@ -87,12 +87,15 @@ Public Class ConfigFormTests
     End Sub
 
     <Fact>
-    Public Sub C3_OkOnACardWithNoEntryStoresNothing()
-        Dim before = File.ReadAllText(store)
+    Public Sub C3_OkOnACardWithNoEntryCreatesIt()
         Dim form = Opened(7)
-        Dialog.Run(form, Sub() form.ButtonOK.PerformClick())
+        Dialog.Run(form, Sub()
+                             form.TextBoxInterface.Text = "bench"
+                             form.ButtonOK.PerformClick()
+                         End Sub)
         Assert.True(form.m_ok)
-        Assert.Equal(before, File.ReadAllText(store))
+        Dim again = Opened(7)
+        Dialog.Run(again, Sub() AssertDefaults(again, "bench", 13))
     End Sub
 
     <Theory>
