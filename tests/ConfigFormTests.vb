@@ -36,33 +36,33 @@ Public Class ConfigFormTests
     End Sub
 
     <Fact>
-    Public Sub C1_OpenShowsTheStoredSettings()
+    Public Sub OpenShowsTheStoredSettings()
         Dim form = Opened(5)
         Dialog.Run(form, Sub() AssertShown(form, "gpio", 12, {True, False, False, True, True}, "Enhanced", "PULSE", True, "BUSY", "1000", False))
     End Sub
 
     <Fact>
-    Public Sub C2_EmptyEntryOpensWithTheFirstFreeNameAndLu()
+    Public Sub EmptyEntryOpensWithTheFirstFreeNameAndLu()
         Dim form = Opened(3)
         Dialog.Run(form, Sub() AssertDefaults(form, "gpio1", 13))
     End Sub
 
     <Fact>
-    Public Sub C2_EntryLackingASettingKeepsItsOwnNameAndLuFree()
+    Public Sub EntryLackingASettingKeepsItsOwnNameAndLuFree()
         File.WriteAllLines(store, File.ReadAllLines(store).Where(Function(line) Not line.StartsWith("Delay=")))
         Dim form = Opened(5)
         Dialog.Run(form, Sub() AssertDefaults(form, "gpio", 12))
     End Sub
 
     <Fact>
-    Public Sub C2_NoEntryCountsNamesUpAndWrapsLuAfter63()
+    Public Sub NoEntryCountsNamesUpAndWrapsLuAfter63()
         File.WriteAllLines(store, Enumerable.Range(0, 52).Select(Function(i) String.Format("[{0}]{1}Name=gpio{2}{1}LU={3}", i, vbLf, If(i = 0, "", i.ToString), 12 + i)))
         Dim form = Opened(7)
         Dialog.Run(form, Sub() AssertDefaults(form, "gpio52", 0))
     End Sub
 
     <Fact>
-    Public Sub C3_OkStoresTheEntryAnew()
+    Public Sub OkStoresTheEntryAnew()
         Dim form = Opened(3)
         Dialog.Run(form, Sub()
                              form.TextBoxInterface.Text = "scope2"
@@ -87,7 +87,7 @@ Public Class ConfigFormTests
     End Sub
 
     <Fact>
-    Public Sub C3_OkOnACardWithNoEntryCreatesIt()
+    Public Sub OkOnACardWithNoEntryCreatesIt()
         Dim form = Opened(7)
         Dialog.Run(form, Sub()
                              form.TextBoxInterface.Text = "bench"
@@ -105,7 +105,7 @@ Public Class ConfigFormTests
     <InlineData("gpio", "400", "Error: The SICL Interface Name is already being used.  Please select another name.")>
     <InlineData("gpio1", "89", "Error: The PCTL Delay needs to be between 90 and 61410 ns.")>
     <InlineData("gpio1", "4e2", "Error: The PCTL Delay needs to be between 90 and 61410 ns.")>
-    Public Sub C4_OkOnBadInputStoresNothing(ByVal name As String, ByVal delay As String, ByVal message As String)
+    Public Sub OkOnBadInputStoresNothing(ByVal name As String, ByVal delay As String, ByVal message As String)
         Dim before = File.ReadAllText(store)
         Dim form = Opened(3)
         Dim messages = Dialog.Run(form, Sub()
@@ -120,7 +120,7 @@ Public Class ConfigFormTests
     End Sub
 
     <Fact>
-    Public Sub C5_ResetShowsTheDefaults()
+    Public Sub ResetShowsTheDefaults()
         Dim before = File.ReadAllText(store)
         Dim form = Opened(5)
         Dialog.Run(form, Sub()
@@ -131,7 +131,7 @@ Public Class ConfigFormTests
     End Sub
 
     <Fact>
-    Public Sub C6_CancelClosesAndStoresNothing()
+    Public Sub CancelClosesAndStoresNothing()
         Dim before = File.ReadAllText(store)
         Dim form = Opened(5)
         Dialog.Run(form, Sub()

@@ -12,7 +12,7 @@ Public Class NewCheckboxClassTests
     End Function
 
     <Fact>
-    Public Sub N1_PaintsTheBoxWithFillColorOrFillImageAndTheTick()
+    Public Sub PaintsTheBoxWithFillColorOrFillImageAndTheTick()
         Dim box As New NewCheckboxClass With {.FillColor = Color.Red}
         Assert.Equal(Color.Red.ToArgb(), Painted(box).GetPixel(6, 11).ToArgb())
 
@@ -28,7 +28,7 @@ Public Class NewCheckboxClassTests
     End Sub
 
     <Fact>
-    Public Sub N2_ClickTogglesOnlyWhenNotReadOnly()
+    Public Sub ClickTogglesOnlyWhenNotReadOnly()
         Dim box As New NewCheckboxClass()
         Dim click = GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance)
         click.Invoke(box, {EventArgs.Empty})

@@ -8,7 +8,7 @@ Public Class OptionsFormTests
     End Function
 
     <Fact>
-    Public Sub O1_SetupShowsTheValues()
+    Public Sub SetupShowsTheValues()
         Dim form As New OptionsForm()
         form.Setup(100, Asc("A"), 13, 16, 30000, 3000)
         Dialog.Run(form, Sub()
@@ -22,7 +22,7 @@ Public Class OptionsFormTests
     End Sub
 
     <Fact>
-    Public Sub O1_SetupShowsNoneAndFallsBack()
+    Public Sub SetupShowsNoneAndFallsBack()
         Dim form As New OptionsForm()
         form.Setup(1, -1, &H10000, 8, 1234, 777)
         Dialog.Run(form, Sub()
@@ -35,7 +35,7 @@ Public Class OptionsFormTests
     End Sub
 
     <Fact>
-    Public Sub O2_OkOnGoodInputSetsTheFields()
+    Public Sub OkOnGoodInputSetsTheFields()
         Dim form = NewForm(8)
         Dialog.Run(form, Sub()
                              form.ComboBox_maxcnt.Text = "128"
@@ -61,7 +61,7 @@ Public Class OptionsFormTests
     <InlineData("LF", &HA)>
     <InlineData("&h1f", &H1F)>
     <InlineData("FFFF", &HFFFF)>
-    Public Sub O2_EndIndicatorForms(ByVal text As String, ByVal expected As Integer)
+    Public Sub EndIndicatorForms(ByVal text As String, ByVal expected As Integer)
         Dim form = NewForm(8)
         Dialog.Run(form, Sub()
                              form.ComboBoxTermChar.Text = "X"
@@ -80,7 +80,7 @@ Public Class OptionsFormTests
     <InlineData(8, "2", "AB", "NONE", "Please enter a single character for the READ TermChar or NONE")>
     <InlineData(8, "2", "NONE", "0x10000", "The READ END Indicator termination word must be between 0x1 and 0xffff or NONE or CR or LF")>
     <InlineData(8, "2", "NONE", "zz", "The READ END Indicator termination word must be between 0x1 and 0xffff or NONE or CR or LF")>
-    Public Sub O3_OkOnBadInputKeepsTheDialogOpen(ByVal gpio_width As Integer, ByVal maxcnt As String, ByVal termchar As String, ByVal eoi As String, ByVal message As String)
+    Public Sub OkOnBadInputKeepsTheDialogOpen(ByVal gpio_width As Integer, ByVal maxcnt As String, ByVal termchar As String, ByVal eoi As String, ByVal message As String)
         Dim form = NewForm(gpio_width)
         Dim messages = Dialog.Run(form, Sub()
                                             form.ComboBox_maxcnt.Text = maxcnt
@@ -94,7 +94,7 @@ Public Class OptionsFormTests
     End Sub
 
     <Fact>
-    Public Sub O4_CancelClosesWithoutOk()
+    Public Sub CancelClosesWithoutOk()
         Dim form = NewForm(8)
         form.m_ok = True
         Dialog.Run(form, Sub()
