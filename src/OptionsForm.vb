@@ -28,8 +28,6 @@ Public Class OptionsForm
     ''' to index 4 (10 sec) and an unlisted update period to index 2 (1 sec).
     ''' </summary>
     Sub Setup(ByVal maxcnt As Integer, ByVal termchar As Integer, ByVal read_eoi As Integer, ByVal gpio_width As Integer, ByVal timeout As Integer, ByVal update_period As Integer)
-        Dim sel As Integer
-
         ComboBox_maxcnt.Text = maxcnt.ToString
 
         If (termchar = -1) Then
@@ -54,8 +52,7 @@ Public Class OptionsForm
         End If
 
 
-        sel = timeout
-        Select Case (sel)
+        Select Case timeout
             Case 0
                 ComboBoxTimeout.SelectedIndex = 0
             Case 500
@@ -72,8 +69,7 @@ Public Class OptionsForm
                 ComboBoxTimeout.SelectedIndex = 4
         End Select
 
-        sel = update_period
-        Select Case sel
+        Select Case update_period
             Case 0
                 ComboBoxUpdatePeriod.SelectedIndex = 0
             Case 500
