@@ -478,7 +478,7 @@ Public Class ConfigForm
     End Sub
 
     ''' <summary>
-    ''' m_ok, m_dataport and m_handshake are set only when validation passes, and m_ok stays True
+    ''' m_ok, m_dataport and m_handshake are set only when validation passes, and m_ok is True
     ''' only when the settings are stored, so the caller reads the summary strings only after OK.
     ''' </summary>
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
@@ -486,8 +486,6 @@ Public Class ConfigForm
 
         result = validate_items()
         If result = 1 Then
-            m_ok = True
-
             Select Case Me.ComboBoxDataPort.SelectedIndex
                 Case 0
                     m_dataport = "Data Port = Compatibility"
